@@ -34,8 +34,8 @@ Public Class PlanePlotterDocument
         put(47, Number(fields(4), 5, "0"))
         put(54, Number(fields(5), 5, "0.0"))
         put(61, Number(fields(6), 5, "0.0"))
-        put(85, If(fields(7) = "", "0000", fields(7).PadLeft(4, "0"c)))
-        put(103, If(fields(10) = "", " ", fields(10)))
+        put(85, fields(7).PadLeft(4, "0"c))
+        put(103, fields(10))
         Return row.ToString()
     End Function
 

@@ -80,7 +80,7 @@ Public Class Form1Tests
             Assert.StartsWith("PROBLEM WITH PORT", form.Label1.Text)
             Assert.True(form.Button1.Enabled)
 
-            Dim taken As New TcpListener(IPAddress.Loopback, FreePort())
+            Dim taken As New TcpListener(IPAddress.Loopback, 0)
             taken.Start()
             Dim port = CType(taken.LocalEndpoint, IPEndPoint).Port
             form.TextBox1.Text = port.ToString()
