@@ -87,7 +87,7 @@ L0:
         ' A refresh of zero or less would make the interval zero, so it falls back to 5.
         If NumericUpDown1.Text <= 0 Then NumericUpDown1.Text = 5
 
-        Timer2.Interval = NumericUpDown1.Text * 1000 / acno.Text
+        Timer2.Interval = Math.Max(1, NumericUpDown1.Text * 1000 / acno.Text)
 
         msg3.Text = "0"
         Timer2.Start()
@@ -135,8 +135,8 @@ L0:
         If NumericUpDown1.Text <= 0 Then NumericUpDown1.Text = 5
 
         ' Spreads one pass over the whole list across the refresh period, one aircraft per tick: 5
-        ' seconds with 20 aircraft gives 250 ms.
-        Timer2.Interval = NumericUpDown1.Text * 1000 / acnon
+        ' seconds with 20 aircraft gives 250 ms, and never less than 1 ms.
+        Timer2.Interval = Math.Max(1, NumericUpDown1.Text * 1000 / acnon)
 
         ppdata = objPP.getallplanedata(msg3.Text, 19)
 
@@ -205,12 +205,13 @@ L0:
 
         er = 0
 L0:
-        ' Any failure, including a write to a dropped client, stops both the timer and the
-        ' listener and reopens the port setup.
+        ' Any failure, including a write to a dropped client, stops the timer, closes the client
+        ' and the listener and reopens the port setup.
         If er = 1 Then
             Label1.ForeColor = Color.DarkRed
             Label1.Text = "ERROR : PLEASE CORRECT AND START AGAIN"
             Timer2.Stop()
+            tcpplaneclient.Close()
             tcpplaneserver.Stop()
             Button1.Enabled = True
             TextBox1.Enabled = True
