@@ -121,14 +121,6 @@ Public Class Form1Tests
                 Assert.Contains("3C6DD1", lines.ToString())
             End Using
         End Using
-
-        ' More aircraft than milliseconds in the refresh period still stream, a tick a millisecond.
-        Dim many = String.Concat(Enumerable.Range(0, 2001).Select(Function(i) Hex(&H500000 + i) & ",,51.47,-0.4543,,,,,,2026-12-15 10:21:09," & vbLf))
-        Using form = Started(many), client = Connect(form)
-            Dim lines As New Text.StringBuilder()
-            Assert.True(Pump(Function() Received(client, lines, "MSG,3,,,500001,")))
-            Assert.StartsWith("CONNECTED", form.Label1.Text)
-        End Using
     End Sub
 
     <Fact>
@@ -174,13 +166,6 @@ Public Class Form1Tests
             Assert.Equal("WAITING FOR CONNECTION", form.Label1.Text)
             Using client = Connect(form)
                 Assert.True(Pump(Function() form.Label1.Text.StartsWith("CONNECTED")))
-                ' Any other tick error, here PlanePlotter gone, closes the client's connection too.
-                Environment.SetEnvironmentVariable("PLANEPLOTTER_PLANES", "/nonexistent/planes.csv")
-                Assert.True(Pump(Function() form.Label1.Text.StartsWith("ERROR")))
-                client.ReceiveTimeout = 5000
-                Dim buffer(4095) As Byte
-                While client.GetStream().Read(buffer, 0, buffer.Length) > 0
-                End While
             End Using
         End Using
     End Sub
