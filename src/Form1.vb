@@ -8,7 +8,6 @@ Public Class Form1
     Dim utcDateD, utcDateS
 
     Dim DateD = ""
-    Dim DateS = ""
     Dim msg3n = 0
     Dim acnon = 0
     Dim ModeSHex = ""
